@@ -1,0 +1,28 @@
+Public Class ItemOledComparer
+    Implements System.Collections.Generic.IComparer(Of ItemOled)
+
+    ''' <summary>
+    ''' Orders by the number Val reads from Numero, so "9" comes before "10". Equal numbers, such as
+    ''' "7" and "7B", fall back to ordinal text order.
+    ''' </summary>
+    Public Function Compare(ByVal item1 As ItemOled, ByVal item2 As ItemOled) As Integer Implements IComparer(Of ItemOled).Compare
+
+        Dim NumeroDuPremierElement As Integer
+        Dim NumeroDuDeuxiemeElement As Integer
+        Dim ValeurRealValue As Integer
+
+        NumeroDuPremierElement = Math.Round(Val(item1.MaTrameOled.Numero))
+        NumeroDuDeuxiemeElement = Math.Round(Val(item2.MaTrameOled.Numero))
+
+        If NumeroDuPremierElement < NumeroDuDeuxiemeElement Then
+            ValeurRealValue = -1
+        ElseIf NumeroDuPremierElement > NumeroDuDeuxiemeElement Then
+            ValeurRealValue = 1
+        Else
+            ValeurRealValue = String.CompareOrdinal(item1.MaTrameOled.Numero, item2.MaTrameOled.Numero)
+        End If
+
+        Return ValeurRealValue
+
+    End Function
+End Class

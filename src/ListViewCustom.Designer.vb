@@ -1,0 +1,4 @@
+Partial Class ListViewCustom
+    Inherits ListView
+
+End Class
