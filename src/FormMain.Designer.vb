@@ -150,7 +150,7 @@ Partial Class FormMain
     Me.tsmiMessageGeneral.Name = "tsmiMessageGeneral"
     Me.tsmiMessageGeneral.Size = New System.Drawing.Size(195, 22)
     Me.tsmiMessageGeneral.Text = "tsmiMessageGeneral"
-    Me.tsmiMessageGeneral.Visible = false
+    Me.tsmiMessageGeneral.Visible = true
     '
     'ToolStripMenuItem1
     '

@@ -98,7 +98,7 @@ Public Class FormMain
 
   End Sub
 
-  Public Sub LogException(ByVal e As Exception)
+  Public Shared Sub LogException(ByVal e As Exception)
 
     TraceApp.Ecrire(e)
 
@@ -179,6 +179,8 @@ Public Class FormMain
     MaConnexionDirectionCourse = New ServeurOledTcp(Parametres.PortDirectionCourse)
 
     MaGestionOled.OuvrirConnexion(Parametres.Modems)
+    MaGestionOled.TimerEnvoi = Parametres.TimerEnvoi
+    LireFichierOled()
 
     _MonImageListe = New ImageList
     _MonImageListe.ColorDepth = ColorDepth.Depth32Bit
@@ -896,7 +898,7 @@ Public Class FormMain
             End If
 
             MonMessage.Append(" (")
-            If MaGestionOled.Connecte(i) Then
+            If MaGestionOled.ModemConnecte(i) Then
               MonMessage.Append(My.Resources.lang.OK)
             Else
               MonMessage.Append(My.Resources.lang.Erreur)

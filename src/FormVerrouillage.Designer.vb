@@ -26,7 +26,7 @@ Partial Class FormVerrouillage
         Me.btSupprimer = New System.Windows.Forms.Button()
         Me.btOk = New System.Windows.Forms.Button()
         Me.btAnnuler = New System.Windows.Forms.Button()
-        Me.lvOledVerrouille = New MyControls.ListViewCustom()
+        Me.lvOledVerrouille = New ListViewCustom()
         Me.colOLED = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.SuspendLayout()
         '
@@ -106,7 +106,7 @@ Partial Class FormVerrouillage
 
     End Sub
     Friend WithEvents btAjouter As Button
-    Friend WithEvents lvOledVerrouille As MyControls.ListViewCustom
+    Friend WithEvents lvOledVerrouille As ListViewCustom
     Friend WithEvents btSupprimer As Button
     Friend WithEvents btOk As Button
     Friend WithEvents btAnnuler As Button

@@ -64,7 +64,7 @@ Public Class Parametres
 
     Public Shared Function Lire() As Parametres
 
-        Dim Parametres As Parametres = MyFunctions.SerialiserXml.Lire(IO.Path.Combine(Fichier.ObtenirRepertoireData(), FICHIER), GetType(Parametres))
+        Dim Parametres As Parametres = MyFunctions.SerialiserXml.Lire(IO.Path.Combine(MyFunctions.Fichier.ObtenirRepertoireData(), FICHIER), GetType(Parametres))
         ' Falls back to the defaults from New when the read returns Nothing.
         If Parametres Is Nothing Then Parametres = New Parametres
 
@@ -74,7 +74,7 @@ Public Class Parametres
 
     Public Shared Sub Ecrire(Parametres As Parametres)
 
-        MyFunctions.SerialiserXml.Ecrire(IO.Path.Combine(Fichier.ObtenirRepertoireData(), FICHIER), Parametres)
+        MyFunctions.SerialiserXml.Ecrire(IO.Path.Combine(MyFunctions.Fichier.ObtenirRepertoireData(), FICHIER), Parametres)
 
     End Sub
 

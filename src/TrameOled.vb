@@ -506,5 +506,6 @@ Public Class TrameOled
         VitesseGps
         ArreterEnvoiDrapeau
         ArreterEnvoiDrapeauInfo
+        DrapeauEssence
     End Enum
 End Class

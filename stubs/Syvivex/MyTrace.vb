@@ -1,0 +1,22 @@
+' Stand-in for the maker's library Syvivex (Syvivex.MyTrace), which can't be had: only the
+' members OledMessenger calls, written from its callers.
+
+Namespace Syvivex.MyTrace
+
+    Public Class TraceApp
+
+        Private Const FICHIER As String = "Trace.txt"
+        Private Shared ReadOnly _Verrou As New Object
+
+        ''' <summary>
+        ''' Appends the time and the exception's text to the trace file in the data folder.
+        ''' </summary>
+        Public Shared Sub Ecrire(ex As Exception)
+            SyncLock _Verrou
+                IO.File.AppendAllText(IO.Path.Combine(MyFunctions.Fichier.ObtenirRepertoireData(), FICHIER), Date.Now.ToString("yyyy-MM-dd HH:mm:ss") & " " & ex.ToString() & Environment.NewLine)
+            End SyncLock
+        End Sub
+
+    End Class
+
+End Namespace
