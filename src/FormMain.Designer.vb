@@ -344,7 +344,7 @@ Partial Class FormMain
     Me.tsbArreterEnvoiDrapeauInfo.Size = New System.Drawing.Size(28, 43)
     Me.tsbArreterEnvoiDrapeauInfo.Text = "tsbArreterEnvoiDrapeauInfo"
     Me.tsbArreterEnvoiDrapeauInfo.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-    Me.tsbArreterEnvoiDrapeauInfo.Visible = false
+    Me.tsbArreterEnvoiDrapeauInfo.Visible = true
     '
     'tsbSeparateur3
     '
@@ -426,7 +426,7 @@ Partial Class FormMain
     Me.tsbMessage.Size = New System.Drawing.Size(73, 43)
     Me.tsbMessage.Text = "tsbMessage"
     Me.tsbMessage.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-    Me.tsbMessage.Visible = false
+    Me.tsbMessage.Visible = true
     '
     'tsbAnnulerMessage
     '
@@ -436,7 +436,7 @@ Partial Class FormMain
     Me.tsbAnnulerMessage.Size = New System.Drawing.Size(115, 43)
     Me.tsbAnnulerMessage.Text = "tsbAnnulerMessage"
     Me.tsbAnnulerMessage.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-    Me.tsbAnnulerMessage.Visible = false
+    Me.tsbAnnulerMessage.Visible = true
     '
     'Timer1
     '
@@ -476,7 +476,7 @@ Partial Class FormMain
     Me.tsslModems.Name = "tsslModems"
     Me.tsslModems.Size = New System.Drawing.Size(87, 17)
     Me.tsslModems.Text = "tsslModems"
-    Me.tsslModems.Visible = false
+    Me.tsslModems.Visible = true
     '
     'tsslAdresseIP
     '

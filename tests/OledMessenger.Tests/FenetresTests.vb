@@ -46,6 +46,15 @@ Public Class FenetresTests
         Appeler(_Fenetre, "AfficherListeOLED")
     End Sub
 
+    ''' <summary>
+    ''' The main window with car 7 (OLED 12) in the list, as the timing feed puts it there.
+    ''' </summary>
+    Private Function OuvrirAvecUneVoiture() As FormMain
+        Ouvrir()
+        Recevoir(TrameOled.ObtenirTrameOled(TRAME_TEMPS.Substring(1, TRAME_TEMPS.Length - 3)))
+        Return _Fenetre
+    End Function
+
     Private Function Cellule(Colonne As ColumnHeader) As ListViewItem.ListViewSubItem
         Return _Fenetre.lvListeOled.Items(0).SubItems(Colonne.Index)
     End Function
@@ -78,10 +87,9 @@ Public Class FenetresTests
 
     <Fact>
     Public Sub LesDrapeauxCochentLeurBoutonEtArreterVideLaListe()
-        Dim Fenetre = Ouvrir()
+        Dim Fenetre = OuvrirAvecUneVoiture()
         Recevoir(New TrameOled("", TrameOled.ADRESSE_BROADCAST, TrameOled.TypeTrame.DrapeauVert))
         Recevoir(New TrameOled("", TrameOled.ADRESSE_BROADCAST, TrameOled.TypeTrame.DrapeauBlanc))
-        Recevoir(TrameOled.ObtenirTrameOled(TRAME_TEMPS.Substring(1, TRAME_TEMPS.Length - 3)))
         Assert.True(Fenetre.tsbDrapeauVert.Checked AndAlso Fenetre.tsbDrapeauBlanc.Checked)
         Assert.Equal(TrameOled.TypeTrame.DrapeauVert, Fenetre.MaGestionOled.Drapeau)
         Assert.Equal(1, Fenetre.lvListeOled.Items.Count)
@@ -94,8 +102,7 @@ Public Class FenetresTests
 
     <Fact>
     Public Sub UnePenaliteVaAuNumeroConnuEtResteRougeJusquALAcquittement()
-        Dim Fenetre = Ouvrir()
-        Recevoir(TrameOled.ObtenirTrameOled(TRAME_TEMPS.Substring(1, TRAME_TEMPS.Length - 3)))
+        Dim Fenetre = OuvrirAvecUneVoiture()
         Assert.Equal(-1, Fenetre.MaGestionOled.ObtenirOled("99"))
         Dim Oled As Integer = Fenetre.MaGestionOled.ObtenirOled("7")
         Recevoir(New TrameOled("7", Oled, TrameOled.TypeTrame.StopAndGo))
@@ -109,8 +116,7 @@ Public Class FenetresTests
 
     <Fact>
     Public Sub UnMessageResteRougeJusquALAcquittement()
-        Dim Fenetre = Ouvrir()
-        Recevoir(TrameOled.ObtenirTrameOled(TRAME_TEMPS.Substring(1, TRAME_TEMPS.Length - 3)))
+        Dim Fenetre = OuvrirAvecUneVoiture()
         Recevoir(New TrameOled("7", 12, TrameOled.TypeTrame.Message1) With {.Message = "PIT THIS LAP".PadRight(FormMain.NB_CARACTERE_MESSAGE, Chr(0))})
         Assert.Equal(Color.Red, Cellule(Fenetre.colMessage).BackColor)
 
