@@ -13,7 +13,9 @@ Namespace Syvivex.MyTrace
         ''' </summary>
         Public Shared Sub Ecrire(ex As Exception)
             SyncLock _Verrou
-                IO.File.AppendAllText(IO.Path.Combine(MyFunctions.Fichier.ObtenirRepertoireData(), FICHIER), Date.Now.ToString("yyyy-MM-dd HH:mm:ss") & " " & ex.ToString() & Environment.NewLine)
+                Using Ecrivain As New IO.StreamWriter(New IO.FileStream(IO.Path.Combine(MyFunctions.Fichier.ObtenirRepertoireData(), FICHIER), IO.FileMode.Append, IO.FileAccess.Write, IO.FileShare.ReadWrite))
+                    Ecrivain.Write(Date.Now.ToString("yyyy-MM-dd HH:mm:ss") & " " & ex.ToString() & Environment.NewLine)
+                End Using
             End SyncLock
         End Sub
 

@@ -64,4 +64,16 @@ Public Class ReseauTests
         Client.Close()
     End Sub
 
+    <Fact>
+    Public Sub LaTraceResteOuverteApresDixFermeturesDuServeur()
+        Dim Repertoire As String = NouveauRepertoireData()
+        For i = 1 To 10
+            Dim Serveur As New ServeurOledTcp(PortLibre())
+            Threading.Thread.Sleep(50)
+            Serveur.FermerConnexion()
+        Next
+        FormMain.LogException(New Exception("Trace apres dix fermetures"))
+        Assert.Contains("Trace apres dix fermetures", TexteDesFichiers(Repertoire))
+    End Sub
+
 End Class
