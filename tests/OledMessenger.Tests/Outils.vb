@@ -18,7 +18,12 @@ Module Outils
     End Function
 
     Function TexteDesFichiers(Repertoire As String) As String
-        Return String.Concat(IO.Directory.GetFiles(Repertoire, "*", IO.SearchOption.AllDirectories).Select(Function(f) IO.File.ReadAllText(f)))
+        TexteDesFichiers = ""
+        For Each Fichier In IO.Directory.GetFiles(Repertoire, "*", IO.SearchOption.AllDirectories)
+            Using Lecteur As New IO.StreamReader(New IO.FileStream(Fichier, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite))
+                TexteDesFichiers &= Lecteur.ReadToEnd()
+            End Using
+        Next
     End Function
 
     Function PortLibre() As Integer
