@@ -253,15 +253,17 @@ Public Class ClientsConnectes
     Public ClientTCP As TcpClient
     Public ClientStream As NetworkStream
     Public Buffer As StringBuilder
+    Private Adresse As EndPoint
 
     Public Sub New(ClientTCP As TcpClient, ClientStream As NetworkStream)
         Me.ClientTCP = ClientTCP
         Me.ClientStream = ClientStream
         Me.Buffer = New StringBuilder()
+        Me.Adresse = ClientTCP.Client.RemoteEndPoint
     End Sub
 
     Public Overrides Function ToString() As String
-        Dim MonAdr As System.Net.IPEndPoint = CType(ClientTCP.Client.RemoteEndPoint, System.Net.IPEndPoint)
+        Dim MonAdr As System.Net.IPEndPoint = CType(Adresse, System.Net.IPEndPoint)
         Return MonAdr.Address.ToString + ":" + CStr(MonAdr.Port)
     End Function
 End Class

@@ -33,6 +33,18 @@ Module Outils
         Ecoute.Stop()
     End Function
 
+    Function ConnecterClient(Port As Integer) As Net.Sockets.TcpClient
+        Dim Client As New Net.Sockets.TcpClient()
+        Attendre(Function()
+                     Try
+                         Client.Connect("127.0.0.1", Port)
+                     Catch ex As Net.Sockets.SocketException
+                     End Try
+                     Return Client.Connected
+                 End Function)
+        Return Client
+    End Function
+
     Function Appeler(Objet As Object, Methode As String, ParamArray Arguments() As Object) As Object
         Return Objet.GetType().GetMethod(Methode, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(Objet, Arguments)
     End Function

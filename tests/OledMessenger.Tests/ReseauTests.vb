@@ -37,14 +37,7 @@ Public Class ReseauTests
         Dim Recues As New Concurrent.BlockingCollection(Of TrameOled)
         Dim Serveur As New ServeurOledTcp(Port)
         AddHandler Serveur.TrameOledRecu, Sub(Recue) Recues.Add(Recue)
-        Dim Client As New Net.Sockets.TcpClient()
-        Attendre(Function()
-                     Try
-                         Client.Connect("127.0.0.1", Port)
-                     Catch ex As Net.Sockets.SocketException
-                     End Try
-                     Return Client.Connected
-                 End Function)
+        Dim Client As Net.Sockets.TcpClient = ConnecterClient(Port)
         Assert.True(Attendre(Function() Serveur.NombreConnectes = 1))
 
         Dim Flux = Client.GetStream()
@@ -62,6 +55,27 @@ Public Class ReseauTests
         Assert.Equal("$x" & vbCrLf, Text.Encoding.ASCII.GetString(Octets))
         Serveur.FermerConnexion()
         Client.Close()
+    End Sub
+
+    <Fact>
+    Public Sub UnClientPartiGardeSonAdresseJusquaCeQueLEnvoiLeRetire()
+        NouveauRepertoireData()
+        Dim Port As Integer = PortLibre()
+        Dim Serveur As New ServeurOledTcp(Port)
+        Dim Client As Net.Sockets.TcpClient = ConnecterClient(Port)
+        Assert.True(Attendre(Function() Serveur.NombreConnectes = 1))
+        Dim Adresse As String = Serveur.ObtenirAdresseClients()
+        Client.Close()
+        Threading.Thread.Sleep(200)
+
+        Serveur.EnvoyerData("x")
+        Threading.Thread.Sleep(200)
+        Assert.Equal(Adresse, Serveur.ObtenirAdresseClients())
+        Assert.True(Attendre(Function()
+                                 Serveur.EnvoyerData("x")
+                                 Return Serveur.NombreConnectes = 0
+                             End Function))
+        Serveur.FermerConnexion()
     End Sub
 
     <Fact>
