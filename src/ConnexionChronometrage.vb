@@ -105,6 +105,7 @@ Public Class ConnexionChronometrage
                         ' "$ABC\r\n" with '$' at 0 and the line feed at 5 yields "ABC".
                         Dim RealTrame As TrameOled = TrameOled.ObtenirTrameOled((Me._Buffer.ToString(StartTramaPos + 1, EndTramaPos - StartTramaPos - 2)))
                         RaiseEvent TrameOledRecu(RealTrame)
+                        StartTramaPos = i
                     End If
 
                 End If

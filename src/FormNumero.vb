@@ -1,5 +1,7 @@
 Public Class FormNumero
 
+    Private _Messages As New List(Of MessageCouleur)
+
     Sub New(Numero As String(), AfficherMessage As Boolean)
 
         ' Cet appel est requis par le concepteur.
@@ -71,6 +73,7 @@ Public Class FormNumero
             End If
         Next
 
+        _Messages.Add(New MessageCouleur(Message, Couleur))
         AfficherMessage()
 
     End Sub
@@ -79,6 +82,7 @@ Public Class FormNumero
 
         Dim i As Integer
         i = cbMessage.SelectedIndex
+        If i <> -1 Then _Messages.RemoveAt(i)
 
         AfficherMessage()
 
@@ -86,6 +90,7 @@ Public Class FormNumero
 
     Private Sub AfficherMessage()
         cbMessage.Items.Clear()
+        cbMessage.Items.AddRange(_Messages.ToArray)
     End Sub
 
     Private Sub cbMessage_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbMessage.SelectedIndexChanged

@@ -211,7 +211,7 @@ Public Class GestionOled
                             CompteurAck = 0
                         End If
                     End If
-                ElseIf Message(Index) = TRAME_ACK_OLED(CompteurAck) Then
+                ElseIf CompteurAck < TRAME_ACK_OLED.Length AndAlso Message(Index) = TRAME_ACK_OLED(CompteurAck) Then
                     CompteurAck += 1
                     If CompteurAck = TRAME_ACK_OLED.Length Then
                         TrameAck = True
@@ -232,9 +232,8 @@ Public Class GestionOled
                             TypeTrame = _OledTypeAck
                         End If
                         If TypeTrame = TrameOled.TypeTrame.Temps OrElse TypeTrame = TrameOled.TypeTrame.Ecart OrElse TypeTrame = TrameOled.TypeTrame.TempsStand Then
-                            ' Time acknowledgements raise the rate of the display last sent to
-                            ' (_OledAck), not of the position carried in the frame.
-                            i = ObtenirIndexOled(_OledAck)
+                            ' Time acknowledgements raise the rate of the display they name.
+                            i = ObtenirIndexOled(Position)
                             If i <> -1 Then
                                 _ListeOled(i).ImageAckRecu = 1
                                 _ListeOled(i).NbAckRecu += 1
@@ -249,9 +248,8 @@ Public Class GestionOled
                             End If
                             i = ObtenirIndexOled(Position)
                             If i <> -1 Then
-                                ' The penalty and message state follows the type last sent
-                                ' (_OledTypeAck), not TypeTrame from the frame.
-                                Select Case _OledTypeAck
+                                ' The penalty and message state follows the acknowledged type.
+                                Select Case TypeTrame
                                     Case TrameOled.TypeTrame.StopAndGo
                                         _ListeOled(i).MaTrameOled.MonTypePenalite = TrameOled.TypePenalite.StopAndGoACK
                                     Case TrameOled.TypeTrame.DriveThrough
@@ -272,15 +270,16 @@ Public Class GestionOled
                                     Case TrameOled.TypeTrame.CoordonneesGps
                                         _ListeOled(i).MaTrameOled.ReponseCoordonneesGPS = "OK"
                                     Case TrameOled.TypeTrame.VitesseGps
-                                        _ListeOled(i).MaTrameOled.VitesseGPS = MesData.ToString()
+                                        If MesData IsNot Nothing Then _ListeOled(i).MaTrameOled.VitesseGPS = MesData.ToString()
                                 End Select
                             End If
                         End If
 
                         ' _IndexOledAck is set only when the item sent last still had sends left,
                         ' so a confirmed item is dropped before its remaining repeats.
-                        If _IndexOledAck <> -1 AndAlso _IndexOledAck < _ListeOledEnvoi.Count Then
+                        If _IndexOledAck <> -1 AndAlso _IndexOledAck < _ListeOledEnvoi.Count AndAlso _ListeOledEnvoi(_IndexOledAck).MaTrameOled.OLED = Position Then
                             _ListeOledEnvoi.RemoveAt(_IndexOledAck)
+                            _IndexOledAck = -1
                         End If
 
 
@@ -447,6 +446,7 @@ Public Class GestionOled
         ' Identical time or gap strings for the same display are dropped before anything else, so
         ' an unchanged value is neither queued nor counted as expected.
         If MaTrameOled.MonTypeTrame = TrameOled.TypeTrame.Temps OrElse MaTrameOled.MonTypeTrame = TrameOled.TypeTrame.Ecart Then
+            SyncLock VerrouListeOled
             If _OledDernierMessage.ContainsKey(MaTrameOled.OLED) Then
                 If String.CompareOrdinal(_OledDernierMessage(MaTrameOled.OLED), MaTrameOled.ChaineRecu) = 0 Then
                     Exit Sub
@@ -456,6 +456,7 @@ Public Class GestionOled
             Else
                 _OledDernierMessage.Add(MaTrameOled.OLED, MaTrameOled.ChaineRecu)
             End If
+            End SyncLock
         End If
 
         IndexOledEnvoi = -1
@@ -693,17 +694,19 @@ Public Class GestionOled
                             If _ListeOledEnvoi2(Index).MaTrameOled.OLED = MaTrameOled.OLED AndAlso
                                                            (
                                                             _ListeOledEnvoi2(Index).MaTrameOled.MonTypeTrame = TrameOled.TypeTrame.DrapeauRougeJaune OrElse
+                                                            _ListeOledEnvoi2(Index).MaTrameOled.MonTypeTrame = TrameOled.TypeTrame.DrapeauBlanc OrElse
+                                                            _ListeOledEnvoi2(Index).MaTrameOled.MonTypeTrame = TrameOled.TypeTrame.ArreterEnvoiDrapeauInfo OrElse
                                                             _ListeOledEnvoi2(Index).MaTrameOled.MonTypeTrame = TrameOled.TypeTrame.DrapeauEssence
                                                            ) Then
                                 IndexOledEnvoi = Index
                                 Exit For
                             End If
                         Next
-                        ' An info flag replaces a pending DrapeauRougeJaune or DrapeauEssence
-                        ' entry for the same target and restarts its 90 rounds.
+                        ' An info flag replaces the pending info flag entry for the same target
+                        ' and restarts its 90 rounds; the entry's own repeat restarts nothing.
                         If IndexOledEnvoi <> -1 Then
                             _ListeOledEnvoi2(IndexOledEnvoi).MaTrameOled.MonTypeTrame = MaTrameOled.MonTypeTrame
-                            _ListeOledEnvoi2(IndexOledEnvoi).CompteurSuppression = COMPTEUR_DRAPEAU_INFO
+                            If _ListeOledEnvoi2(IndexOledEnvoi).MaTrameOled IsNot MaTrameOled Then _ListeOledEnvoi2(IndexOledEnvoi).CompteurSuppression = COMPTEUR_DRAPEAU_INFO
                         Else
                             _ListeOledEnvoi2.Add(New ItemOledEnvoi2(MaTrameOled, COMPTEUR_DRAPEAU_INFO))
                             IndexOledEnvoi = _ListeOledEnvoi2.Count - 1
@@ -745,6 +748,7 @@ Public Class GestionOled
             _OledAck = 0
             _OledTypeAck = TrameOled.TypeTrame.Temps
             _ListeOledEnvoi2.Clear()
+            _OledDernierMessage.Clear()
         End SyncLock
     End Sub
 

@@ -227,7 +227,7 @@ Public Class ItemOledEnvoi
                             ListByte.Add(ObtenirNombreTemps(Me.MaTrameOled.Temps, ItemOledEnvoi.CodeAsciiTemps.Minute))
                             ListByte.Add(ObtenirNombreTemps(Me.MaTrameOled.Temps, ItemOledEnvoi.CodeAsciiTemps.Seconde))
                         Else
-                            ListByte.Add(Math.Round(Me.MaTrameOled.Temps / 256))
+                            ListByte.Add(Me.MaTrameOled.Temps \ 256)
                             ListByte.Add((Me.MaTrameOled.Temps Mod 256))
                             ListByte.Add(0)
                         End If

@@ -34,6 +34,7 @@ Public Class ServeurOledTcp
 
             _MesClientsConnectes = New List(Of ClientsConnectes)()
             _MonTcpListener = New TcpListener(IPAddress.Any, Port)
+            _MonTcpListener.Start()
 
             _MonThreadEcouteTCP = New Threading.Thread(AddressOf EcouterConnexionTCP)
             _MonThreadEcouteTCP.Start()
@@ -72,8 +73,6 @@ Public Class ServeurOledTcp
         Dim ClientTCP As TcpClient
         Dim ClientStream As NetworkStream
 
-        _MonTcpListener.Start()
-
         While True
             Try
                 ClientTCP = _MonTcpListener.AcceptTcpClient()
@@ -104,7 +103,7 @@ Public Class ServeurOledTcp
             SyncLock _MonObjetSync
                 For i = _MesClientsConnectes.Count - 1 To 0 Step -1
                     Try
-                        If _MesClientsConnectes(i).ClientStream.DataAvailable Then
+                        If _MesClientsConnectes(i).ClientTCP.Client.Poll(0, SelectMode.SelectRead) Then
                             NbOctetsLus = _MesClientsConnectes(i).ClientStream.Read(data, 0, data.Length)
                             If NbOctetsLus > 0 Then
                                 DataRecu(_MesClientsConnectes(i).Buffer, System.Text.Encoding.ASCII.GetString(data, 0, NbOctetsLus))
@@ -149,6 +148,7 @@ Public Class ServeurOledTcp
                         'Une trame est trouvée
                         MaTrame = TrameOled.ObtenirTrameOled(Buffer.ToString(DebutTrame + 1, FinTrame - DebutTrame - 2))
                         RaiseEvent TrameOledRecu(MaTrame)
+                        DebutTrame = i
                     End If
                 End If
             Next

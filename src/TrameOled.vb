@@ -288,7 +288,7 @@ Public Class TrameOled
             Case TypeTrame.TempsCourse
                 If tt(3).IndexOf("L"c) = -1 Then
                     Integer.TryParse(tt(3), TmpTrame.Temps)
-                    If tt(3)(0) = "-" Then
+                    If tt(3).StartsWith("-") Then
                         TmpTrame.Tours = 2
                     Else
                         TmpTrame.Tours = 1

@@ -249,6 +249,24 @@ Public Class FenetresTests
     End Sub
 
     <Fact>
+    Public Sub LaFenetreNumeroAjouteEtSupprimeDesMessages()
+        Using Dialogue As New FormNumero({"7"}, True)
+            Dialogue.cbMessage.Text = "BOX BOX BOX NOW"
+            Dialogue.rbRouge.Checked = True
+            Appeler(Dialogue, "btAjouter_Click", Dialogue.btAjouter, EventArgs.Empty)
+            Dialogue.cbMessage.Text = "PIT"
+            Dialogue.rbVert.Checked = True
+            Appeler(Dialogue, "btAjouter_Click", Dialogue.btAjouter, EventArgs.Empty)
+            Dim Messages = Function() Dialogue.cbMessage.Items.Cast(Of MessageCouleur).Select(Function(m) m.Message & " " & m.Couleur.ToString())
+            Assert.Equal({"BOX BOX BOX N Rouge", "PIT Vert"}, Messages())
+
+            Dialogue.cbMessage.SelectedIndex = 0
+            Appeler(Dialogue, "btSupprimer_Click", Dialogue.btSupprimer, EventArgs.Empty)
+            Assert.Equal({"PIT Vert"}, Messages())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LEtatDesModemsSuitLeurLien()
         Dim Modem As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         Modem.Start()

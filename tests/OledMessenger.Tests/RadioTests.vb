@@ -62,10 +62,23 @@ Public Class RadioTests
         Dim Crc As UInteger = ItemOledEnvoi.CalculerCRC16(Octets.ToArray(), 0, Octets.Count - 1)
         Octets.AddRange({CByte(Crc \ 256), CByte(Crc Mod 256)})
         Octets.InsertRange(0, {&HAA, &HAA, &HD4, &HD4})
-        _Modem.Write(Octets.ToArray(), 0, Octets.Count)
-        Dim Texte As String = Nothing
-        Assert.True(_Acquittements.TryTake(Texte, 5000))
-        Assert.Equal(Oled.ToString("D5") & " (ACK)", Texte)
+        Recevoir(Octets.ToArray(), Oled)
+    End Sub
+
+    ''' <summary>
+    ''' The modem hands these bytes on; one acknowledgement must be read for each OLED given.
+    ''' </summary>
+    Private Sub Recevoir(Octets As Byte(), ParamArray Oleds() As Integer)
+        _Modem.Write(Octets, 0, Octets.Length)
+        For Each Oled In Oleds
+            Dim Texte As String = Nothing
+            Assert.True(_Acquittements.TryTake(Texte, 5000))
+            Assert.Equal(Oled.ToString("D5") & " (ACK)", Texte)
+        Next
+    End Sub
+
+    Private Sub Top()
+        Appeler(_Gestion, "_MonTimer_Elapsed", Nothing, Nothing)
     End Sub
 
     Private Function Oled12() As TrameOled
@@ -100,6 +113,9 @@ Public Class RadioTests
         LireTrame(12, TrameOled.TypeTrame.StopAndGo)
         ' Unacknowledged, the penalty is sent again from the repeat list.
         LireTrame(12, TrameOled.TypeTrame.StopAndGo)
+        ' The acknowledgement names its type, whatever went out last.
+        _Gestion.AjouterOled(TrameOled.ObtenirTrameOled("13;8;0;4;15;2;84456;1;4;1;1500;5;2L;3;0;0;0"), 5)
+        LireTrame(13, TrameOled.TypeTrame.Temps)
         Acquitter(TrameOled.TypeTrame.StopAndGo, 12)
         Assert.Equal(TrameOled.TypePenalite.StopAndGoACK, Oled12().MonTypePenalite)
         Assert.Empty(CType(Champ(_Gestion, "_ListeOledEnvoi2"), IList))
@@ -113,6 +129,9 @@ Public Class RadioTests
 
         _Gestion.AjouterOled(New TrameOled("", 12, TrameOled.TypeTrame.VitesseGps), 5)
         LireTrame(12, TrameOled.TypeTrame.VitesseGps)
+        ' Three bytes of the long header then another byte, and a short acknowledgement with no speed.
+        Recevoir({170, 170, 212, 0, 6, 107, 28}, 12)
+        Assert.Equal("", Oled12().VitesseGPS)
         Acquitter(TrameOled.TypeTrame.VitesseGps, 12, 12, 255)
         Assert.Equal("12 * ", Oled12().VitesseGPS)
     End Sub
@@ -136,6 +155,36 @@ Public Class RadioTests
         _Gestion.RemiseZero()
         Assert.Empty(_Gestion.ListeOled)
         Assert.Empty(EnAttente())
+    End Sub
+
+    <Fact>
+    Public Sub UnAcquittementNeRetireQueLaTrameQuIlConfirme()
+        Dim EnAttente = Function(Oled As Integer) CType(Champ(_Gestion, "_ListeOledEnvoi"), List(Of ItemOledEnvoi)).Where(Function(Item) Item.MaTrameOled.OLED = Oled).Count()
+        Dim Recus = Function(Oled As Integer) _Gestion.ListeOled.Single(Function(Item) Item.MaTrameOled.OLED = Oled).NbAckRecu
+        _Gestion.TimerEnvoi = 600000
+        _Gestion.AjouterOled(TrameOled.ObtenirTrameOled("12;7;0;3;15;2;83456;1;4;1;1500;5;2L;3;0;0;0"), 5)
+        _Gestion.AjouterOled(TrameOled.ObtenirTrameOled("13;8;0;4;15;2;84456;1;4;1;1500;5;2L;3;0;0;0"), 5)
+        Do Until CInt(Champ(_Gestion, "_OledAck")) = 12
+            Top()
+        Loop
+
+        ' Two short acknowledgements before the next tick: the second has nothing left to confirm.
+        Recevoir({6, 107, 28, 6, 107, 28}, 12, 12)
+        Assert.Equal({0, 1}, {EnAttente(12), EnAttente(13)})
+        ' A long one counts for the display it names.
+        Acquitter(TrameOled.TypeTrame.Temps, 13)
+        Assert.Equal({2, 1}, {Recus(12), Recus(13)})
+    End Sub
+
+    <Fact>
+    Public Sub UnDrapeauInfoGardeUneSeuleRepetitionQuiSEpuise()
+        _Gestion.TimerEnvoi = 600000
+        _Gestion.AjouterOled(New TrameOled("", TrameOled.ADRESSE_BROADCAST, TrameOled.TypeTrame.DrapeauBlanc), 1)
+        ' Two rounds of repeats, 21 ticks each.
+        For i = 1 To 42
+            Top()
+        Next
+        Assert.Equal(88, CType(Champ(_Gestion, "_ListeOledEnvoi2"), List(Of ItemOledEnvoi2)).Single().CompteurSuppression)
     End Sub
 
 End Class

@@ -58,24 +58,28 @@ Public Class ReseauTests
     End Sub
 
     <Fact>
-    Public Sub UnClientPartiGardeSonAdresseJusquaCeQueLEnvoiLeRetire()
+    Public Sub UnClientPartiQuitteLaListeSansAttendreUnEnvoi()
         NouveauRepertoireData()
         Dim Port As Integer = PortLibre()
         Dim Serveur As New ServeurOledTcp(Port)
         Dim Client As Net.Sockets.TcpClient = ConnecterClient(Port)
         Assert.True(Attendre(Function() Serveur.NombreConnectes = 1))
-        Dim Adresse As String = Serveur.ObtenirAdresseClients()
         Client.Close()
-        Threading.Thread.Sleep(200)
-
-        Serveur.EnvoyerData("x")
-        Threading.Thread.Sleep(200)
-        Assert.Equal(Adresse, Serveur.ObtenirAdresseClients())
-        Assert.True(Attendre(Function()
-                                 Serveur.EnvoyerData("x")
-                                 Return Serveur.NombreConnectes = 0
-                             End Function))
+        Assert.True(Attendre(Function() Serveur.NombreConnectes = 0))
+        Assert.Equal("", Serveur.ObtenirAdresseClients())
         Serveur.FermerConnexion()
+    End Sub
+
+    <Fact>
+    Public Sub UnPortDejaPrisLaisseLeServeurSansEcoute()
+        Dim Repertoire As String = NouveauRepertoireData()
+        Dim Occupant As New Net.Sockets.TcpListener(Net.IPAddress.Any, 0)
+        Occupant.Start()
+        Dim Serveur As New ServeurOledTcp(CType(Occupant.LocalEndpoint, Net.IPEndPoint).Port)
+        Assert.Equal(0, Serveur.PortEcoute)
+        Serveur.FermerConnexion()
+        Occupant.Stop()
+        Assert.Contains("SocketException", TexteDesFichiers(Repertoire))
     End Sub
 
     <Fact>
