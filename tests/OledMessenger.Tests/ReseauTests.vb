@@ -73,7 +73,7 @@ Public Class ReseauTests
     <Fact>
     Public Sub UnPortDejaPrisLaisseLeServeurSansEcoute()
         Dim Repertoire As String = NouveauRepertoireData()
-        Dim Occupant As New Net.Sockets.TcpListener(Net.IPAddress.Any, 0)
+        Dim Occupant As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         Occupant.Start()
         Dim Serveur As New ServeurOledTcp(CType(Occupant.LocalEndpoint, Net.IPEndPoint).Port)
         Assert.Equal(0, Serveur.PortEcoute)
