@@ -500,7 +500,7 @@ Public Class FormMain
           ' This uses the same all-NUL payload as the cancel-message button. It is queued directly
           ' with three times NbTransmission repeats, bypassing ReceptionTrameOled, which would
           ' queue an OLED 65535 message only once.
-          Dim TrameMessage As New TrameOled("", 65535, TrameOled.TypeTrame.Message1)
+          Dim TrameMessage As New TrameOled("", TrameOled.ADRESSE_BROADCAST, TrameOled.TypeTrame.Message1)
           TrameMessage.Message = "".PadRight(NB_CARACTERE_MESSAGE, ControlChars.NullChar)
           MaGestionOled.AjouterOled(TrameMessage, Parametres.NbTransmission * 3)
         End If
@@ -544,7 +544,7 @@ Public Class FormMain
 
       Dim MaTrameOled As New TrameOled
       ' OLED 65535 routes the frame to the flag path of ReceptionTrameOled.
-      MaTrameOled.OLED = 65535
+      MaTrameOled.OLED = TrameOled.ADRESSE_BROADCAST
       If sender Is tsbDrapeauVert Then
         MaTrameOled.MonTypeTrame = TrameOled.TypeTrame.DrapeauVert
       ElseIf sender Is tsbDrapeauJaune Then
@@ -953,7 +953,7 @@ Public Class FormMain
     ' Frames with OLED 65535 take the flag path and use their own repeat counts. Every other value
     ' is queued with Parametres.NbTransmission repeats and triggers a list refresh on the next
     ' tick.
-    If TrameOledRecu.OLED <> 65535 Then
+    If TrameOledRecu.OLED <> TrameOled.ADRESSE_BROADCAST Then
 
       MaGestionOled.AjouterOled(TrameOledRecu, Parametres.NbTransmission)
       AfficherOled = True
@@ -1207,7 +1207,7 @@ Public Class FormMain
 
     If Parametres.ActiverMessageGeneral Then
 
-      Dim TrameMessageGeneral As New TrameOled("", 65535, TrameOled.TypeTrame.Message1)
+      Dim TrameMessageGeneral As New TrameOled("", TrameOled.ADRESSE_BROADCAST, TrameOled.TypeTrame.Message1)
 
       If Parametres.EnvoyerMessageGeneral Then
         MessageGeneral = Parametres.MessageGeneral
@@ -1436,7 +1436,7 @@ Public Class FormMain
     Dim MaTrameOled As TrameOled
 
     MaTrameOled = New TrameOled
-    MaTrameOled.OLED = 65535
+    MaTrameOled.OLED = TrameOled.ADRESSE_BROADCAST
     MaTrameOled.MonTypeTrame = TrameOled.TypeTrame.TempsCourse
     ' 120000 × 2.5 gives 300000.
     MaTrameOled.Temps = 120000 * 2.5

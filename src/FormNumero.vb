@@ -61,7 +61,7 @@ Public Class FormNumero
         ' Parsed as (Message = "") = False, so only non-empty text is cut to its first 13
         ' characters; 15 typed characters become 13.
         If Message = "" = False Then
-            If Message.Length > 13 Then Message = Message.Substring(0, 13)
+            If Message.Length > FormMain.NB_CARACTERE_MESSAGE Then Message = Message.Substring(0, FormMain.NB_CARACTERE_MESSAGE)
         End If
 
         ' Every child of gbCouleurs is cast to RadioButton; if none is checked, Couleur keeps its

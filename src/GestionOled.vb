@@ -464,7 +464,7 @@ Public Class GestionOled
             Try
                 ' OLED 65535 marks a broadcast and has no entry in the display list. OLED 0 means
                 ' an LED display found by AfficheurLed.
-                If MaTrameOled.OLED <> UShort.MaxValue Then
+                If MaTrameOled.OLED <> TrameOled.ADRESSE_BROADCAST Then
                     'Chercher le numéro d'OLED
                     If MaTrameOled.OLED <> 0 Then
                         Index = ObtenirIndexOled(MaTrameOled.OLED)
@@ -576,7 +576,7 @@ Public Class GestionOled
                     Case TrameOled.TypeTrame.Temps,
                         TrameOled.TypeTrame.Ecart,
                         TrameOled.TypeTrame.TempsStand
-                        If MaTrameOled.OLED <> 0 AndAlso MaTrameOled.OLED <> UShort.MaxValue Then
+                        If MaTrameOled.OLED <> 0 AndAlso MaTrameOled.OLED <> TrameOled.ADRESSE_BROADCAST Then
                             'Recherche s'il n'est pas déjà à envoyer
 
                             IndexOledEnvoi = -1
@@ -650,7 +650,7 @@ Public Class GestionOled
                         TrameOled.TypeTrame.SecteurJaune,
                         TrameOled.TypeTrame.DrapeauVert,
                         TrameOled.TypeTrame.ArreterEnvoiDrapeau
-                        If MaTrameOled.OLED = UShort.MaxValue Then
+                        If MaTrameOled.OLED = TrameOled.ADRESSE_BROADCAST Then
                             ' A new flag restarts the refresh count, so the next automatic refresh
                             ' comes 51 ticks later.
                             _CompteurDrapeau = 0
@@ -658,11 +658,11 @@ Public Class GestionOled
                             'Chercher s'il n'existe pas déjà un Drapeau
                             IndexOledEnvoi = -1
                             For Index = 0 To _ListeOledEnvoi.Count - 1
-                                ' A pending broadcast holding type 2 to 5 or SecteurJaune is
-                                ' reused, so only one flag entry is queued at a time.
+                                ' A pending broadcast holding a track flag, DrapeauVert to DrapeauRouge
+                                ' or SecteurJaune, is reused, so only one flag entry is queued at a time.
                                 If _ListeOledEnvoi(Index).MaTrameOled.OLED = MaTrameOled.OLED AndAlso
-                                    ((_ListeOledEnvoi(Index).MaTrameOled.MonTypeTrame >= 2 AndAlso
-                                    _ListeOledEnvoi(Index).MaTrameOled.MonTypeTrame <= 5) OrElse
+                                    ((_ListeOledEnvoi(Index).MaTrameOled.MonTypeTrame >= TrameOled.TypeTrame.DrapeauVert AndAlso
+                                    _ListeOledEnvoi(Index).MaTrameOled.MonTypeTrame <= TrameOled.TypeTrame.DrapeauRouge) OrElse
                                     _ListeOledEnvoi(Index).MaTrameOled.MonTypeTrame = TrameOled.TypeTrame.SecteurJaune) Then
 
                                     IndexOledEnvoi = Index
@@ -774,13 +774,13 @@ Public Class GestionOled
 
                     ' Broadcasts (65535) are not recorded, so a short acknowledgement after a flag
                     ' still points at the last display.
-                    If _ListeOledEnvoi(_IndexOledEnvoi).MaTrameOled.OLED <> UShort.MaxValue Then
+                    If _ListeOledEnvoi(_IndexOledEnvoi).MaTrameOled.OLED <> TrameOled.ADRESSE_BROADCAST Then
                         _OledAck = _ListeOledEnvoi(_IndexOledEnvoi).MaTrameOled.OLED
                         _OledTypeAck = _ListeOledEnvoi(_IndexOledEnvoi).MaTrameOled.MonTypeTrame
                     End If
 
                     'Sauvegarde de l'Oled à confirmer
-                    If _ListeOledEnvoi(_IndexOledEnvoi).MaTrameOled.OLED <> UShort.MaxValue Then
+                    If _ListeOledEnvoi(_IndexOledEnvoi).MaTrameOled.OLED <> TrameOled.ADRESSE_BROADCAST Then
                         If _ListeOledEnvoi(_IndexOledEnvoi).CompteurEnvoi > 0 Then
                             _IndexOledAck = _IndexOledEnvoi
                         Else
@@ -815,7 +815,7 @@ Public Class GestionOled
             If _CompteurDrapeau > COMPTEUR_DRAPEAU Then
                 ' AjouterOled takes VerrouListeOled again; SyncLock is re-entrant on the same
                 ' thread, so this call does not block.
-                AjouterOled(New TrameOled("", UShort.MaxValue, _Drapeau), 1)
+                AjouterOled(New TrameOled("", TrameOled.ADRESSE_BROADCAST, _Drapeau), 1)
             End If
 
             ' Walked backwards because items can be removed inside the loop.

@@ -37,7 +37,7 @@ Public Class ItemOledEnvoi
             ' A panel block is built when the frame has an LED panel address, or when OLED is
             ' 65535 and one of the four track flags is current. In the second case the block is
             ' addressed 0xFFFF.
-            If (Me.MaTrameOled.AfficheurLed <> 0 OrElse (Me.MaTrameOled.OLED = 65535 AndAlso (DrapeauEnCours = TrameOled.TypeTrame.DrapeauVert OrElse DrapeauEnCours = TrameOled.TypeTrame.DrapeauJaune OrElse DrapeauEnCours = TrameOled.TypeTrame.SafetyCar OrElse DrapeauEnCours = TrameOled.TypeTrame.DrapeauRouge))) Then
+            If (Me.MaTrameOled.AfficheurLed <> 0 OrElse (Me.MaTrameOled.OLED = TrameOled.ADRESSE_BROADCAST AndAlso (DrapeauEnCours = TrameOled.TypeTrame.DrapeauVert OrElse DrapeauEnCours = TrameOled.TypeTrame.DrapeauJaune OrElse DrapeauEnCours = TrameOled.TypeTrame.SafetyCar OrElse DrapeauEnCours = TrameOled.TypeTrame.DrapeauRouge))) Then
 
                 Dim DebutCRC As Integer
                 Dim FinCRC As Integer
@@ -62,7 +62,7 @@ Public Class ItemOledEnvoi
 
                 ValeurCouleur = 0
 
-                If Me.MaTrameOled.OLED = 65535 Then
+                If Me.MaTrameOled.OLED = TrameOled.ADRESSE_BROADCAST Then
 
                     If (DrapeauEnCours = TrameOled.TypeTrame.DrapeauJaune) Then
                         ListByte.Add(&H30)
