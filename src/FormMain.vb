@@ -653,9 +653,9 @@ Public Class FormMain
 #Region "Penalitité + gps"
   Private Sub tsbStopGo_Click(sender As Object, e As EventArgs) Handles tsbStopAndGo.Click, tsbDriveThrough.Click, tsbAnnulerPenalite.Click, tsbDrapeauNoir.Click, tsbDrapeauNoirBlanc.Click, tsbDrapeauNoirOrange.Click, tsbCoordonneesGps.Click, tsbVitessesGps.Click, tsbSupprimerCoordonneesGps.Click, tsbSupprimerVitessesGps.Click
 
-    Dim Penalite As String
+    Dim NumeroCourse As String
     Dim TypePenalite As String
-    Dim NumeroCourse As Integer
+    Dim NumeroOled As Integer
 
     If sender Is tsbStopAndGo Then
       TypePenalite = My.Resources.lang.StopAndGo
@@ -681,49 +681,49 @@ Public Class FormMain
 
     ' GPS buttons skip the number prompt and use the "all" label as the number.
     If sender Is tsbVitessesGps OrElse sender Is tsbCoordonneesGps OrElse sender Is tsbSupprimerVitessesGps OrElse sender Is tsbSupprimerCoordonneesGps Then
-      Penalite = My.Resources.lang.Tous
+      NumeroCourse = My.Resources.lang.Tous
     Else
-      Penalite = InputBox(My.Resources.lang.MsgNumeroCourse, TypePenalite)
+      NumeroCourse = InputBox(My.Resources.lang.MsgNumeroCourse, TypePenalite)
     End If
 
     ' InputBox returns an empty string on Cancel, which aborts without sending.
-    If Penalite <> "" Then
+    If NumeroCourse <> "" Then
 
-      If MessageBox.Show(My.Resources.lang.MsgConfirmation & " :" & vbCrLf & vbCrLf & My.Resources.lang.Envoyer & " : " & TypePenalite & " -> " & Penalite, My.Resources.lang.MsgConfirmation, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
+      If MessageBox.Show(My.Resources.lang.MsgConfirmation & " :" & vbCrLf & vbCrLf & My.Resources.lang.Envoyer & " : " & TypePenalite & " -> " & NumeroCourse, My.Resources.lang.MsgConfirmation, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
 
-        NumeroCourse = MaGestionOled.ObtenirOled(Penalite)
+        NumeroOled = MaGestionOled.ObtenirOled(NumeroCourse)
 
         If sender Is tsbStopAndGo Then
           ' A number that does not resolve (ObtenirOled gives -1) drops the penalty with no
           ' message.
-          If NumeroCourse <> -1 Then ReceptionTrameOled(New TrameOled(Penalite, NumeroCourse, TrameOled.TypeTrame.StopAndGo))
+          If NumeroOled <> -1 Then ReceptionTrameOled(New TrameOled(NumeroCourse, NumeroOled, TrameOled.TypeTrame.StopAndGo))
         ElseIf sender Is tsbDriveThrough Then
-          If NumeroCourse <> -1 Then ReceptionTrameOled(New TrameOled(Penalite, NumeroCourse, TrameOled.TypeTrame.DriveThrough))
+          If NumeroOled <> -1 Then ReceptionTrameOled(New TrameOled(NumeroCourse, NumeroOled, TrameOled.TypeTrame.DriveThrough))
         ElseIf sender Is tsbDrapeauNoir Then
-          If NumeroCourse <> -1 Then ReceptionTrameOled(New TrameOled(Penalite, NumeroCourse, TrameOled.TypeTrame.DrapeauNoir))
+          If NumeroOled <> -1 Then ReceptionTrameOled(New TrameOled(NumeroCourse, NumeroOled, TrameOled.TypeTrame.DrapeauNoir))
         ElseIf sender Is tsbDrapeauNoirBlanc Then
-          If NumeroCourse <> -1 Then ReceptionTrameOled(New TrameOled(Penalite, NumeroCourse, TrameOled.TypeTrame.DrapeauNoirBlanc))
+          If NumeroOled <> -1 Then ReceptionTrameOled(New TrameOled(NumeroCourse, NumeroOled, TrameOled.TypeTrame.DrapeauNoirBlanc))
         ElseIf sender Is tsbDrapeauNoirOrange Then
-          If NumeroCourse <> -1 Then ReceptionTrameOled(New TrameOled(Penalite, NumeroCourse, TrameOled.TypeTrame.DrapeauNoirOrange))
+          If NumeroOled <> -1 Then ReceptionTrameOled(New TrameOled(NumeroCourse, NumeroOled, TrameOled.TypeTrame.DrapeauNoirOrange))
         ElseIf sender Is tsbCoordonneesGps Then
-          If NumeroCourse <> -1 Then
-            ReceptionTrameOled(New TrameOled(Penalite, NumeroCourse, TrameOled.TypeTrame.CoordonneesGps))
+          If NumeroOled <> -1 Then
+            ReceptionTrameOled(New TrameOled(NumeroCourse, NumeroOled, TrameOled.TypeTrame.CoordonneesGps))
           Else
-            Dim ListeNumeroCourse = MaGestionOled.ObtenirOledCoordonneesGPS(False)
-            For i As Integer = 0 To ListeNumeroCourse.Length - 1
-              ReceptionTrameOled(New TrameOled("", ListeNumeroCourse(i), TrameOled.TypeTrame.CoordonneesGps, Parametres.CoordonneeGps))
+            Dim ListeNumeroOled = MaGestionOled.ObtenirOledCoordonneesGPS(False)
+            For i As Integer = 0 To ListeNumeroOled.Length - 1
+              ReceptionTrameOled(New TrameOled("", ListeNumeroOled(i), TrameOled.TypeTrame.CoordonneesGps, Parametres.CoordonneeGps))
             Next
           End If
           ' Records that coordinate requests are pending, so a later flag change can withdraw
           ' them.
           EnvoiCoordonneesGPS = True
         ElseIf sender Is tsbVitessesGps Then
-          If NumeroCourse <> -1 Then
-            ReceptionTrameOled(New TrameOled(Penalite, NumeroCourse, TrameOled.TypeTrame.VitesseGps))
+          If NumeroOled <> -1 Then
+            ReceptionTrameOled(New TrameOled(NumeroCourse, NumeroOled, TrameOled.TypeTrame.VitesseGps))
           Else
-            Dim ListeNumeroCourse = MaGestionOled.ObtenirOledVitesseGPS(False)
-            For i As Integer = 0 To ListeNumeroCourse.Length - 1
-              ReceptionTrameOled(New TrameOled("", ListeNumeroCourse(i), TrameOled.TypeTrame.VitesseGps))
+            Dim ListeNumeroOled = MaGestionOled.ObtenirOledVitesseGPS(False)
+            For i As Integer = 0 To ListeNumeroOled.Length - 1
+              ReceptionTrameOled(New TrameOled("", ListeNumeroOled(i), TrameOled.TypeTrame.VitesseGps))
             Next
           End If
           EnvoiVitesseGPS = True
@@ -737,7 +737,7 @@ Public Class FormMain
           EnvoiVitesseGPS = False
           AfficherOled = True
         Else
-          If NumeroCourse <> -1 Then ReceptionTrameOled(New TrameOled(Penalite, NumeroCourse, TrameOled.TypeTrame.AnnulerPenalite))
+          If NumeroOled <> -1 Then ReceptionTrameOled(New TrameOled(NumeroCourse, NumeroOled, TrameOled.TypeTrame.AnnulerPenalite))
         End If
 
       End If
@@ -1375,7 +1375,7 @@ Public Class FormMain
 
 #Region "DirectionCourse"
 
-  Private Sub DelegateReceptionTrameOled2(ByVal TrameOledRecu As TrameOled) Handles MaConnexionDirectionCourse.TrameOledRecu
+  Private Sub DelegateReceptionTrameOledDirectionCourse(ByVal TrameOledRecu As TrameOled) Handles MaConnexionDirectionCourse.TrameOledRecu
 
     Try
 

@@ -242,7 +242,7 @@ Public Class GestionOled
                         Else
                             ' A matching acknowledgement stops the periodic repeat of that command
                             ' for that display.
-                            i = ObtenirIndexOled2(Position, TypeTrame)
+                            i = ObtenirIndexOledEnvoi2(Position, TypeTrame)
                             If i <> -1 Then
                                 _ListeOledEnvoi2.RemoveAt(i)
                             End If
@@ -330,7 +330,7 @@ Public Class GestionOled
         Return -1
     End Function
 
-    Private Function ObtenirIndexOled2(OLED As Integer, Type As TrameOled.TypeTrame) As Integer
+    Private Function ObtenirIndexOledEnvoi2(OLED As Integer, Type As TrameOled.TypeTrame) As Integer
         For Index As Integer = 0 To _ListeOledEnvoi2.Count - 1
             If _ListeOledEnvoi2(Index).MaTrameOled.OLED = OLED AndAlso _ListeOledEnvoi2(Index).MaTrameOled.MonTypeTrame = Type Then
                 Return Index

@@ -9,20 +9,20 @@ Public Class ItemOledComparer
 
         Dim NumeroDuPremierElement As Integer
         Dim NumeroDuDeuxiemeElement As Integer
-        Dim ValeurRealValue As Integer
+        Dim Resultat As Integer
 
         NumeroDuPremierElement = Math.Round(Val(item1.MaTrameOled.Numero))
         NumeroDuDeuxiemeElement = Math.Round(Val(item2.MaTrameOled.Numero))
 
         If NumeroDuPremierElement < NumeroDuDeuxiemeElement Then
-            ValeurRealValue = -1
+            Resultat = -1
         ElseIf NumeroDuPremierElement > NumeroDuDeuxiemeElement Then
-            ValeurRealValue = 1
+            Resultat = 1
         Else
-            ValeurRealValue = String.CompareOrdinal(item1.MaTrameOled.Numero, item2.MaTrameOled.Numero)
+            Resultat = String.CompareOrdinal(item1.MaTrameOled.Numero, item2.MaTrameOled.Numero)
         End If
 
-        Return ValeurRealValue
+        Return Resultat
 
     End Function
 End Class

@@ -41,7 +41,7 @@ Public Class ItemOledEnvoi
 
                 Dim DebutCRC As Integer
                 Dim FinCRC As Integer
-                Dim ValeurCouleur As Byte
+                Dim ValeurPosition As Byte
 
                 ListByte.Add(255)
                 ListByte.Add(255)
@@ -60,7 +60,7 @@ Public Class ItemOledEnvoi
                     ListByte.Add(255)
                 End If
 
-                ValeurCouleur = 0
+                ValeurPosition = 0
 
                 If Me.MaTrameOled.OLED = TrameOled.ADRESSE_BROADCAST Then
 
@@ -78,11 +78,11 @@ Public Class ItemOledEnvoi
                     ListByte.Add(Me.MaTrameOled.AfficheurLedCouleur)
                     ' Position is written in decimal and parsed as hex, so 12 becomes 0x12 (18).
                     ' Only 0 to 99 fit a byte; larger values throw.
-                    Dim valstring As Integer = Me.MaTrameOled.Position Mod 256
-                    ValeurCouleur = Convert.ToByte(valstring.ToString, 16)
+                    Dim Position As Integer = Me.MaTrameOled.Position Mod 256
+                    ValeurPosition = Convert.ToByte(Position.ToString, 16)
                 End If
 
-                ListByte.Add(ValeurCouleur)
+                ListByte.Add(ValeurPosition)
                 ListByte.Add(Me.MaTrameOled.AfficheurLedLuminosite)
                 FinCRC = ListByte.Count - 1
 
