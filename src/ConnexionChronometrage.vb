@@ -103,7 +103,7 @@ Public Class ConnexionChronometrage
                     If Me._Buffer.Chars(StartTramaPos) = CARACTERE_DEBUT_TRAME Then
                         ' Leaves out the '$' and the two characters ending at the line feed:
                         ' "$ABC\r\n" with '$' at 0 and the line feed at 5 yields "ABC".
-                        Dim MaTrame As TrameOled = TrameOled.ObtenirTrameOled((Me._Buffer.ToString(StartTramaPos + 1, EndTramaPos - StartTramaPos - 2)))
+                        Dim MaTrame As TrameOled = TrameOled.ObtenirTrameOled(Me._Buffer.ToString(StartTramaPos + 1, EndTramaPos - StartTramaPos - 2))
                         RaiseEvent TrameOledRecu(MaTrame)
                         StartTramaPos = i
                     End If

@@ -1221,7 +1221,7 @@ Public Class FormMain
           ' Seconds is the 0 to 59 part of the TimeSpan. It is rounded down to a multiple of 5, so
           ' the display changes at most every five seconds. 13 s gives 10 and 37 s gives 35, so 6
           ' min 13 s shows as "06 : 10" and 1 h 2 min 37 s shows as "01 : 02 : 35".
-          Dim Secondes = CType(TempsRestantMessageGeneral.Seconds \ 10, Integer) * 10
+          Dim Secondes = (TempsRestantMessageGeneral.Seconds \ 10) * 10
           If TempsRestantMessageGeneral.Seconds Mod 10 >= 5 Then Secondes += 5
 
           If TempsRestantMessageGeneral.Hours > 0 Then

@@ -58,9 +58,8 @@ Public Class FormNumero
 
         Message = cbMessage.Text
 
-        ' Parsed as (Message = "") = False, so only non-empty text is cut to its first 13
-        ' characters; 15 typed characters become 13.
-        If Message = "" = False Then
+        ' Only non-empty text is cut to its first 13 characters; 15 typed characters become 13.
+        If Message <> "" Then
             If Message.Length > FormMain.NB_CARACTERE_MESSAGE Then Message = Message.Substring(0, FormMain.NB_CARACTERE_MESSAGE)
         End If
 
@@ -95,9 +94,8 @@ Public Class FormNumero
 
     Private Sub cbMessage_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbMessage.SelectedIndexChanged
 
-        ' Parsed as (SelectedIndex = -1) = False, and every list item must be a MessageCouleur for
-        ' the cast to succeed.
-        If cbMessage.SelectedIndex = -1 = False Then
+        ' Every list item must be a MessageCouleur for the cast to succeed.
+        If cbMessage.SelectedIndex <> -1 Then
             Dim m As MessageCouleur = CType(cbMessage.SelectedItem, MessageCouleur)
             For Each r As RadioButton In gbCouleurs.Controls
                 If CInt(r.Tag) = m.Couleur Then

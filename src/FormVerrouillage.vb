@@ -36,8 +36,7 @@ Public Class FormVerrouillage
         ' means no entry and is never added.
         Integer.TryParse(InputBox(My.Resources.lang.MsgNumeroOled, My.Resources.lang.Ajouter), Oled)
 
-        If Not Oled = 0 _
-            AndAlso Not OledVerrouille.Contains(Oled) Then
+        If Oled <> 0 AndAlso Not OledVerrouille.Contains(Oled) Then
             OledVerrouille.Add(Oled)
             ' The list stays sorted, and each list view row shows the entry at the same position,
             ' which removal relies on.
@@ -49,8 +48,7 @@ Public Class FormVerrouillage
     End Sub
 
     Private Sub btSupprimer_Click(sender As Object, e As EventArgs) Handles btSupprimer.Click
-        For i As Integer = lvOledVerrouille.SelectedIndices.Count - 1 _
-            To 0 Step -1
+        For i As Integer = lvOledVerrouille.SelectedIndices.Count - 1 To 0 Step -1
 
             ' Removes from the highest selected index down, so earlier removals do not shift the
             ' indices still to be removed.
@@ -68,8 +66,7 @@ Public Class FormVerrouillage
 
         lvOledVerrouille.BeginUpdate()
 
-        For i As Integer = 0 _
-            To OledVerrouille.Count - 1
+        For i As Integer = 0 To OledVerrouille.Count - 1
             lvOledVerrouille.Items.Add(OledVerrouille(i).ToString)
 
         Next i

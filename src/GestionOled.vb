@@ -173,7 +173,7 @@ Public Class GestionOled
                                 ' The last two bytes are the CRC, high byte first. On a mismatch
                                 ' the match is dropped and scanning goes on from the next
                                 ' character.
-                                If CInt(Octets(Octets.Length - 2) * 256 + Octets(Octets.Length - 1)) = ItemOledEnvoi.CalculerCRC16(Octets, 0, Octets.Length - 3) Then
+                                If Octets(Octets.Length - 2) * 256 + Octets(Octets.Length - 1) = ItemOledEnvoi.CalculerCRC16(Octets, 0, Octets.Length - 3) Then
                                     TrameAck = True
                                     TypeTrame = CType(Octets(1), TrameOled.TypeTrame)
                                     ' Position is big-endian: bytes 1 and 44 give 300. A position
@@ -441,7 +441,6 @@ Public Class GestionOled
         Dim Index2 As Integer
         Dim AjoutOled As Boolean = False
         Dim IndexOledEnvoi As Integer
-        Dim OledEnvoi As ItemOledEnvoi
 
         ' Identical time or gap strings for the same display are dropped before anything else, so
         ' an unchanged value is neither queued nor counted as expected.

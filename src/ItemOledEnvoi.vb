@@ -78,8 +78,7 @@ Public Class ItemOledEnvoi
                     ListByte.Add(Me.MaTrameOled.AfficheurLedCouleur)
                     ' Position is written in decimal and parsed as hex, so 12 becomes 0x12 (18).
                     ' Only 0 to 99 fit a byte; larger values throw.
-                    Dim Position As Integer = Me.MaTrameOled.Position Mod 256
-                    ValeurPosition = Convert.ToByte(Position.ToString, 16)
+                    ValeurPosition = Convert.ToByte((Me.MaTrameOled.Position Mod 256).ToString, 16)
                 End If
 
                 ListByte.Add(ValeurPosition)

@@ -182,7 +182,6 @@ Public Class ServeurOledTcp
                     _MesClientsConnectes(i).ClientStream.Close()
                     _MesClientsConnectes(i).ClientTCP.Close()
                     _MesClientsConnectes(i) = Nothing
-                    _MesClientsConnectes(i) = Nothing
                     _MesClientsConnectes.RemoveAt(i)
                 End Try
             Next
@@ -218,7 +217,6 @@ Public Class ServeurOledTcp
                 For i = 0 To _MesClientsConnectes.Count - 1
                     _MesClientsConnectes(i).ClientStream.Close()
                     _MesClientsConnectes(i).ClientTCP.Close()
-                    _MesClientsConnectes(i) = Nothing
                     _MesClientsConnectes(i) = Nothing
                 Next
                 _MesClientsConnectes.Clear()
