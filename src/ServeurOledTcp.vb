@@ -21,7 +21,7 @@ Public Class ServeurOledTcp
 
 #End Region
 
-#Region "Ajout OledMessenger.Net"
+#Region "Synchronisation"
 
     Private _MonObjetSync As Object = New Object()
 
@@ -78,7 +78,6 @@ Public Class ServeurOledTcp
                 ClientTCP = _MonTcpListener.AcceptTcpClient()
                 ClientStream = ClientTCP.GetStream()
 
-                'Ajout Sync OledMessenger.Net
                 SyncLock _MonObjetSync
                     _MesClientsConnectes.Add(New ClientsConnectes(ClientTCP, ClientStream))
                 End SyncLock
@@ -99,7 +98,6 @@ Public Class ServeurOledTcp
 
         While (True)
 
-            'Ajout Sync OledMessenger.Net
             SyncLock _MonObjetSync
                 For i = _MesClientsConnectes.Count - 1 To 0 Step -1
                     Try
@@ -172,7 +170,6 @@ Public Class ServeurOledTcp
 
         data = System.Text.Encoding.ASCII.GetBytes("$" + Chaine + ControlChars.CrLf)
 
-        'Ajout Sync OledMessenger.Net
         SyncLock _MonObjetSync
             For i = _MesClientsConnectes.Count - 1 To 0 Step -1
                 Try
@@ -212,7 +209,6 @@ Public Class ServeurOledTcp
                 _MonThreadReceptionTCP = Nothing
             End If
 
-            'Ajout Sync OledMessenger.Net
             SyncLock _MonObjetSync
                 For i = 0 To _MesClientsConnectes.Count - 1
                     _MesClientsConnectes(i).ClientStream.Close()
@@ -229,12 +225,11 @@ Public Class ServeurOledTcp
 
 #End Region
 
-#Region "Info" 'OledMessenger.Net
+#Region "Info"
 
     Public Function ObtenirAdresseClients() As String
         Dim Resultat As String = ""
         Dim i As Integer
-        'Ajout Sync OledMessenger.Net
         SyncLock _MonObjetSync
             For i = 0 To _MesClientsConnectes.Count - 1
                 Resultat = Resultat + _MesClientsConnectes(i).ToString + ControlChars.CrLf

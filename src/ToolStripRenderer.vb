@@ -3,8 +3,8 @@ Public Class ToolStripRenderer
 
     Protected Overrides Sub OnRenderButtonBackground(ByVal e As System.Windows.Forms.ToolStripItemRenderEventArgs)
 
-        Dim MonToolStripButton As ToolStripButton = CType(e.Item, System.Windows.Forms.ToolStripButton) 'Refonte OledMessenger.net
-        If MonToolStripButton.Checked Then 'Refonte OledMessenger.net
+        Dim MonToolStripButton As ToolStripButton = CType(e.Item, System.Windows.Forms.ToolStripButton)
+        If MonToolStripButton.Checked Then
 
             Dim bgColor As New SolidBrush(Color.LightBlue)
             Dim bgOutline As New Pen(Color.DeepSkyBlue)
@@ -15,11 +15,11 @@ Public Class ToolStripRenderer
             bgColor.Dispose()
             bgOutline.Dispose()
 
-        Else 'Refonte OledMessenger.net
+        Else
 
-            MyBase.OnRenderButtonBackground(e)  'Refonte OledMessenger.net
+            MyBase.OnRenderButtonBackground(e)
 
-        End If 'Refonte OledMessenger.net
+        End If
 
     End Sub
 
